@@ -46,16 +46,21 @@ Friend Class TerminalServer
     Public Function GetSessions() As IList(Of ITerminalServicesSession) Implements ITerminalServer.GetSessions
         Dim sessions As New SortedDictionary(Of Integer, TerminalServicesSession)
         Dim sStat As String
+        Dim sFields() As String
         Dim iSessionId As Integer
 
         Open()
         For Each p As Process In Process.GetProcesses()
             Try
-                ' The name field may hold spaces and brackets, so the fields are counted after its last ')'.
+                ' The name field may hold spaces and brackets, so the fields are counted after its last ')':
+                ' the state, then the parent, the group and the session. A zombie (Z) has ended already.
                 sStat = IO.File.ReadAllText("/proc/" & p.Id & "/stat")
-                iSessionId = CInt(sStat.Substring(sStat.LastIndexOf(")"c) + 2).Split(" "c)(3))
-                If Not sessions.ContainsKey(iSessionId) Then sessions(iSessionId) = New TerminalServicesSession(iSessionId)
-                sessions(iSessionId).Processes.Add(New TerminalServicesProcess(p.Id, p.ProcessName))
+                sFields = sStat.Substring(sStat.LastIndexOf(")"c) + 2).Split(" "c)
+                iSessionId = CInt(sFields(3))
+                If sFields(0) <> "Z" Then
+                    If Not sessions.ContainsKey(iSessionId) Then sessions(iSessionId) = New TerminalServicesSession(iSessionId)
+                    sessions(iSessionId).Processes.Add(New TerminalServicesProcess(p.Id, p.ProcessName))
+                End If
             Catch ex As Exception
                 ' The process ended while the list was read.
             End Try
