@@ -54,12 +54,13 @@ Friend Class TerminalServer
             Try
                 ' The name field may hold spaces and brackets, so the fields are counted after its last ')':
                 ' the state, then the parent, the group and the session. A zombie (Z) has ended already.
+                ' Mono names the processes that it started by their path, so the path is left out.
                 sStat = IO.File.ReadAllText("/proc/" & p.Id & "/stat")
                 sFields = sStat.Substring(sStat.LastIndexOf(")"c) + 2).Split(" "c)
                 iSessionId = CInt(sFields(3))
                 If sFields(0) <> "Z" Then
                     If Not sessions.ContainsKey(iSessionId) Then sessions(iSessionId) = New TerminalServicesSession(iSessionId)
-                    sessions(iSessionId).Processes.Add(New TerminalServicesProcess(p.Id, p.ProcessName))
+                    sessions(iSessionId).Processes.Add(New TerminalServicesProcess(p.Id, IO.Path.GetFileName(p.ProcessName)))
                 End If
             Catch ex As Exception
                 ' The process ended while the list was read.
