@@ -59,8 +59,8 @@ Module modGeneral
     ''' Sorts the list's items by the text of one column, descending when bDescending is True.
     ''' </summary>
     Public Sub SortMyListViewByColumn(ByVal lv As ListView, ByVal iColumn As Integer, ByVal bDescending As Boolean)
+        ' Setting the sorter sorts the items.
         lv.ListViewItemSorter = New ListViewColumnSorter(iColumn, bDescending)
-        lv.Sort()
     End Sub
 
     ''' <summary>

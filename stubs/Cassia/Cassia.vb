@@ -49,7 +49,6 @@ Friend Class TerminalServer
         Dim sFields() As String
         Dim iSessionId As Integer
 
-        Open()
         For Each p As Process In Process.GetProcesses()
             Try
                 ' The name field may hold spaces and brackets, so the fields are counted after its last ')':
