@@ -19,9 +19,16 @@ Module modGeneral
             mbDescending = bDescending
         End Sub
 
+        ''' <summary>
+        ''' The text of the column, "" for an item that is still being added and has no such subitem yet.
+        ''' </summary>
+        Private Function ColumnText(ByVal oItem As Object) As String
+            Dim lvi As ListViewItem = CType(oItem, ListViewItem)
+            ColumnText = If(miColumn < lvi.SubItems.Count, lvi.SubItems(miColumn).Text, "")
+        End Function
+
         Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
-            Dim iResult As Integer = String.Compare(CType(x, ListViewItem).SubItems(miColumn).Text, _
-                                                    CType(y, ListViewItem).SubItems(miColumn).Text)
+            Dim iResult As Integer = String.Compare(ColumnText(x), ColumnText(y))
             If mbDescending Then iResult = -iResult
             Compare = iResult
         End Function

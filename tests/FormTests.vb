@@ -18,8 +18,8 @@ Public Class FormTests
     End Sub
 
     ''' <summary>A process in a session of its own: its session id is its process id.</summary>
-    Private Shared Function StartInOwnSession() As Process
-        Return Process.Start(New ProcessStartInfo("setsid", "sleep 300") With {.UseShellExecute = False})
+    Private Shared Function StartInOwnSession(Optional ByVal sCommand As String = "sleep 300") As Process
+        Return Process.Start(New ProcessStartInfo("setsid", sCommand) With {.UseShellExecute = False})
     End Function
 
     Private Shared Function Rows(ByVal lv As ListView) As List(Of String)
@@ -100,6 +100,26 @@ Public Class FormTests
         Assert.Equal({p.Id & " sleep"}, before)
         Assert.Empty(after)
         Assert.True(p.HasExited)
+    End Sub
+
+    <Fact>
+    Public Sub RefreshListReloadsEveryProcessOfTheSessionSortedByName()
+        ' The shell starts tail before sleep, so their ids run against their names.
+        Dim p As Process = StartInOwnSession("sh -c ""tail -f /dev/null & sleep 300""")
+        Dim frm As frmTasks = TsManager.My.Forms.frmTasks
+        Dim names As List(Of String) = Nothing
+
+        TsManager.My.Forms.frmMain.txtServer.Text = "localhost"
+        WhenShown(Sub()
+                      frm.RefreshListToolStripMenuItem.PerformClick()
+                      names = frm.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToList()
+                      frm.Close()
+                  End Sub)
+        frm.LoadTheForm(p.Id, Nothing)
+        Process.Start("pkill", "-s " & p.Id).WaitForExit()
+
+        Assert.Equal(3, names.Count)
+        Assert.Equal({"sleep", "tail"}, names.Skip(1))
     End Sub
 
     <Fact>
