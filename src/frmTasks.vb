@@ -122,19 +122,22 @@ Public Class frmTasks
 
     Private Sub KillProcessToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KillProcessToolStripMenuItem.Click
         Dim LVI As ListViewItem
-        Dim p As System.Diagnostics.Process
+        Dim p As ITerminalServicesProcess
 
         Try
             If ConfirmYesOrNo("") Then
                 ' With nothing selected, nothing is killed and the list is not refreshed.
                 If ListView1.SelectedItems.Count > 0 Then
-                    'get process id and kill it
-                    For Each LVI In ListView1.SelectedItems
-                        'kill this process
-                        p = Process.GetProcessById(CInt(LVI.Text))
-                        ' An exception on any process ends the loop and skips the refresh.
-                        p.Kill()
-                    Next
+                    'get process id and kill it on the server that the list was read from
+                    Using ts As ITerminalServer = New TerminalServicesManager().GetRemoteServer(frmMain.txtServer.Text)
+                        ts.Open()
+                        For Each LVI In ListView1.SelectedItems
+                            'kill this process
+                            p = ts.GetProcess(CInt(LVI.Text))
+                            ' An exception on any process ends the loop and skips the refresh.
+                            p.Kill()
+                        Next
+                    End Using
 
                     'pause one second
                     Wait(1)

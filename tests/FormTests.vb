@@ -85,11 +85,18 @@ Public Class FormTests
         Dim frm As frmTasks = TsManager.My.Forms.frmTasks
         Dim before As List(Of String) = Nothing
         Dim after As List(Of String) = Nothing
+        Dim bRunningAfterKillOnOtherServer As Boolean
 
         TsManager.My.Forms.frmMain.txtServer.Text = "localhost"
         WhenShown(Sub()
                       before = Rows(frm.ListView1)
                       frm.ListView1.Items(0).Selected = True
+                      ' The process is killed on the named server, not looked up on this machine.
+                      TsManager.My.Forms.frmMain.txtServer.Text = "elsewhere"
+                      AnswerYes()
+                      frm.KillProcessToolStripMenuItem.PerformClick()
+                      bRunningAfterKillOnOtherServer = Not p.HasExited
+                      TsManager.My.Forms.frmMain.txtServer.Text = "localhost"
                       AnswerYes()
                       frm.KillProcessToolStripMenuItem.PerformClick()
                       after = Rows(frm.ListView1)
@@ -98,6 +105,7 @@ Public Class FormTests
         frm.LoadTheForm(p.Id, Nothing)
 
         Assert.Equal({p.Id & " sleep"}, before)
+        Assert.True(bRunningAfterKillOnOtherServer)
         Assert.Empty(after)
         Assert.True(p.HasExited)
     End Sub

@@ -12,6 +12,7 @@ Public Interface ITerminalServer
     Inherits IDisposable
     Sub Open()
     Function GetSessions() As IList(Of ITerminalServicesSession)
+    Function GetProcess(ByVal processId As Integer) As ITerminalServicesProcess
 End Interface
 
 Public Interface ITerminalServicesSession
@@ -23,6 +24,7 @@ End Interface
 Public Interface ITerminalServicesProcess
     ReadOnly Property ProcessId As Integer
     ReadOnly Property ProcessName As String
+    Sub Kill()
 End Interface
 
 Friend Class TerminalServer
@@ -68,6 +70,11 @@ Friend Class TerminalServer
         Return New List(Of ITerminalServicesSession)(sessions.Values)
     End Function
 
+    ''' <summary>The process with this id on this machine; an id that no process has throws.</summary>
+    Public Function GetProcess(ByVal processId As Integer) As ITerminalServicesProcess Implements ITerminalServer.GetProcess
+        Return New TerminalServicesProcess(processId, IO.Path.GetFileName(Process.GetProcessById(processId).ProcessName))
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
     End Sub
 End Class
@@ -101,5 +108,9 @@ Friend Class TerminalServicesProcess
     Public Sub New(ByVal id As Integer, ByVal name As String)
         ProcessId = id
         ProcessName = name
+    End Sub
+
+    Public Sub Kill() Implements ITerminalServicesProcess.Kill
+        Process.GetProcessById(ProcessId).Kill()
     End Sub
 End Class
