@@ -51,7 +51,7 @@ Public Class frmTasks
 
             Call LoadList()
 
-            'dispaly as modal
+            'display as modal
             Me.ShowDialog(CallingForm)
 
             bResult = True

@@ -37,7 +37,7 @@ Public Class frmTextToSend
       ' Reset so a reused form does not report an earlier Send.
       mOK = False
 
-      'dispaly as modal
+      'display as modal
       Me.ShowDialog(CallingForm)
 
       ' sText keeps its value unless Send closed the form.
